@@ -1,0 +1,176 @@
+Imports System.IO
+
+Public Class Form1
+
+    Dim hp As String = "http://www.stylesoft.example/yamaha/software/stylevoicechange"
+    Dim mail As String = "mailto:info@stylesoft.example"
+    Dim copyright As String
+    Dim tech As String = "http://www.stylesoft.example/yamaha/articles/software_4.htm"
+    Dim f As Single = 1
+    Dim fillist As New ArrayList
+    Dim sFolder, dFolder As String
+    Dim enfil, f1open, f2open As Boolean
+    Dim writeBytes As ArrayList
+    Dim convSets As ArrayList
+    Dim convVoiceOld As ArrayList
+    Dim convVoiceNew As ArrayList
+    Dim finish As Boolean = True
+
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.AllowDrop = True
+        Dim cAttributes() As Object = System.Reflection.Assembly.GetExecutingAssembly.GetCustomAttributes(GetType(System.Reflection.AssemblyCopyrightAttribute), False)
+        If cAttributes.Length = 0 Then
+            copyright = "© Sample Author"
+        Else
+            copyright = CType(cAttributes(0), System.Reflection.AssemblyCopyrightAttribute).Copyright
+        End If
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click, Button2.Click
+        Me.Dispose()
+    End Sub
+
+    Private Sub OpenFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFileToolStripMenuItem.Click
+        ' True means the list holds picked files, and False means it holds a folder's contents.
+        enfil = True
+        fillist.Clear()
+        OpenFileDialog1.Multiselect = True
+        OpenFileDialog1.Filter = YamahaCommon.validStyleExtensions
+        OpenFileDialog1.FileName = ""
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+            For Each filename As String In OpenFileDialog1.FileNames
+                fillist.Add(filename)
+            Next
+            f1open = True
+        End If
+    End Sub
+
+    Private Sub OpenFolderToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenFolderToolStripMenuItem.Click
+        FolderBrowserDialog1.Description = "Select Source Folder"
+        FolderBrowserDialog1.ShowNewFolderButton = False
+        Dim result As DialogResult = FolderBrowserDialog1.ShowDialog()
+        sFolder = FolderBrowserDialog1.SelectedPath
+        If sFolder = "" Then
+            MessageBox.Show("No Folder selected", "Error")
+            Exit Sub
+        End If
+        FolderBrowserDialog1.Description = "Select Destination Folder"
+        FolderBrowserDialog1.ShowNewFolderButton = True
+        result = FolderBrowserDialog1.ShowDialog()
+        dFolder = FolderBrowserDialog1.SelectedPath
+        ' Output goes to a separate folder, so the two paths must differ.
+        If sFolder = dFolder Then
+            MessageBox.Show("Source Folder and Destination Folder MUST be different Folders. Please retry!", "Error")
+            Exit Sub
+        End If
+        enfil = False
+        fillist.Clear()
+        getfiles(sFolder)
+        Me.Update()
+        f1open = True
+    End Sub
+
+
+    Private Sub getfiles(ByVal srcFolder As String)
+        Dim fils() As String
+
+        Try
+            ' Only files directly in the folder are listed, not those in subfolders. Any exception
+            ' is swallowed, leaving whatever was already added.
+            fils = System.IO.Directory.GetFiles(srcFolder)
+            For Each filnavn As String In fils
+                Dim fil As New FileInfo(filnavn)
+                ' The extension is the lower-cased text after the last dot. A name with no dot is
+                ' tested as a whole.
+                If YamahaCommon.exts.Contains(filnavn.ToLower.Substring(filnavn.LastIndexOf(".") + 1)) Then
+                    fillist.Add(filnavn)
+                End If
+            Next
+        Catch
+        End Try
+    End Sub
+
+    Private Sub OpenConversionFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenConversionFileToolStripMenuItem.Click
+        ' All three lists are rebuilt on each open, so data from an earlier conversion file never
+        ' mixes with the new one. Index i of convVoiceOld pairs with index i of convVoiceNew.
+        convSets = New ArrayList
+        convVoiceOld = New ArrayList
+        convVoiceNew = New ArrayList
+        OpenFileDialog1.FileName = ""
+        OpenFileDialog1.Filter = "Tekstfiler (*.txt)|*.txt|Alle filer (*.*)|*.*"""
+        Dim tekst As String
+        Dim convData As Array
+        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+            Dim MyFileToRead As New System.IO.StreamReader(OpenFileDialog1.FileName)
+            ' Reading stops at the first empty line, and at end of file, since ReadLine then
+            ' returns Nothing and Nothing equals "" in VB. Any lines after a blank line are
+            ' ignored.
+            Do
+                tekst = MyFileToRead.ReadLine()
+                If tekst <> "" Then
+                    convSets.Add(tekst)
+                    ' Each line must read "old;new", and only the first two fields are used. For
+                    ' example "Grand Piano;Bright Piano" maps the first voice to the second.
+                    convData = tekst.Split(";")
+                    convVoiceOld.Add(convData(0))
+                    convVoiceNew.Add(convData(1))
+                End If
+            Loop Until tekst = ""
+            MyFileToRead.Close()
+        End If
+        f2open = True
+    End Sub
+
+    Private Sub VoiceChange_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' Conversion needs both style files and a conversion file chosen.
+        If f1open And f2open Then
+            convertfile()
+        Else
+            MessageBox.Show("No conversion data file opened and/or No style file selected.", "Error")
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Pads to three digits: 7 gives "007", 42 gives "042" and 123 gives "123". Values of 1000 and
+    ''' above come back unpadded.
+    ''' </summary>
+    Function convSt(ByVal tal As Integer) As String
+        Dim tmpstr As String = ""
+        If tal >= 100 Then
+            tmpstr = CStr(tal)
+        ElseIf tal >= 10 Then
+            tmpstr = "0" & CStr(tal)
+        Else
+            tmpstr = "00" & CStr(tal)
+        End If
+        Return tmpstr
+    End Function
+
+
+    Private Sub HelpToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem1.Click
+        Process.Start("help.htm")
+    End Sub
+
+    Private Sub OnlineHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnlineHelpToolStripMenuItem.Click
+        Process.Start(hp & "/help.htm")
+    End Sub
+
+    Private Sub TechnicalHelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TechnicalHelpToolStripMenuItem.Click
+        Process.Start(tech)
+    End Sub
+
+    Private Sub CheckForNewVersionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckForNewVersionToolStripMenuItem.Click
+        Process.Start(hp & "/index.htm#" & Application.ProductVersion)
+    End Sub
+
+    Private Sub RegistrationToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RegistrationToolStripMenuItem.Click
+        Dim regis As New Regis(f)
+        regis.ShowDialog(Me)
+    End Sub
+
+    Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
+        Dim abo As New About(Application.ProductVersion, copyright, mail, hp, f)
+        abo.ShowDialog(Me)
+    End Sub
+End Class
