@@ -97,7 +97,7 @@ Public Class Form1
         convVoiceOld = New ArrayList
         convVoiceNew = New ArrayList
         OpenFileDialog1.FileName = ""
-        OpenFileDialog1.Filter = "Tekstfiler (*.txt)|*.txt|Alle filer (*.*)|*.*"""
+        OpenFileDialog1.Filter = "Tekstfiler (*.txt)|*.txt|Alle filer (*.*)|*.*"
         Dim tekst As String
         Dim convData As Array
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
@@ -109,8 +109,9 @@ Public Class Form1
                 tekst = MyFileToRead.ReadLine()
                 If tekst <> "" Then
                     convSets.Add(tekst)
-                    ' Each line must read "old;new", and only the first two fields are used. For
-                    ' example "Grand Piano;Bright Piano" maps the first voice to the second.
+                    ' Each line must read "old;new", and only the first two fields are used. A voice
+                    ' is MSB-LSB-program, each of three digits: for example "000-112-000;000-112-001"
+                    ' maps the first voice to the second.
                     convData = tekst.Split(";")
                     convVoiceOld.Add(convData(0))
                     convVoiceNew.Add(convData(1))
@@ -130,6 +131,125 @@ Public Class Form1
         End If
     End Sub
 
+
+    Private Sub Form1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    Private Sub Form1_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
+        ' Dropped files are picked files, as with Open File(s), keeping the style files only.
+        enfil = True
+        fillist.Clear()
+        For Each filename As String In e.Data.GetData(DataFormats.FileDrop)
+            If YamahaCommon.exts.Contains(filename.ToLower.Substring(filename.LastIndexOf(".") + 1)) Then
+                fillist.Add(filename)
+            End If
+        Next
+        f1open = True
+    End Sub
+
+    Private Sub convertfile()
+        Dim written As Integer = 0
+        Dim target As String
+        For Each filename As String In fillist
+            writeBytes = New ArrayList(File.ReadAllBytes(filename))
+            changeChunks(0, writeBytes.Count)
+            If enfil Then
+                SaveFileDialog1.InitialDirectory = Path.GetDirectoryName(filename)
+                SaveFileDialog1.FileName = Path.GetFileName(filename)
+                finish = SaveFileDialog1.ShowDialog() = DialogResult.OK
+                target = SaveFileDialog1.FileName
+            Else
+                finish = True
+                target = Path.Combine(dFolder, Path.GetFileName(filename))
+            End If
+            If finish Then
+                File.WriteAllBytes(target, CType(writeBytes.ToArray(GetType(Byte)), Byte()))
+                written += 1
+            End If
+        Next
+        MessageBox.Show(written & " file(s) written.", "Style Voice Change")
+    End Sub
+
+    ''' <summary>
+    ''' Walks the chunks of writeBytes from start to last, each a 4-character id and a 4-byte
+    ''' big-endian length. MTrk chunks are tracks, and OTSc holds an MTrk chunk for each One Touch
+    ''' Setting.
+    ''' </summary>
+    Private Sub changeChunks(ByVal start As Integer, ByVal last As Integer)
+        Do While start + 8 <= last
+            Dim id As String = ""
+            Dim length As Integer = 0
+            For i As Integer = 0 To 3
+                id &= Chr(writeBytes(start + i))
+                length = length * 256 + writeBytes(start + 4 + i)
+            Next
+            If id = "MTrk" Then changeTrack(start + 8, start + 8 + length)
+            If id = "OTSc" Then changeChunks(start + 8, start + 8 + length)
+            start += 8 + length
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Walks the events of a track. For each channel, msb and lsb hold where the value of its last
+    ''' bank select MSB and LSB stands (0 while it had none), and a program change after both
+    ''' changes the voice where convVoiceOld names it.
+    ''' </summary>
+    Private Sub changeTrack(ByVal pos As Integer, ByVal last As Integer)
+        Dim msb(15), lsb(15) As Integer
+        Dim status, channel, length As Integer
+        Do While pos < last
+            readNumber(pos)
+            If writeBytes(pos) = &HFF Or writeBytes(pos) = &HF0 Or writeBytes(pos) = &HF7 Then
+                ' A meta event (FF type length data) or a sysex (F0 or F7 length data) is passed over.
+                pos += If(writeBytes(pos) = &HFF, 2, 1)
+                length = readNumber(pos)
+                pos += length
+            Else
+                ' Running status: with no status byte, the last one applies.
+                If writeBytes(pos) >= &H80 Then
+                    status = writeBytes(pos)
+                    pos += 1
+                End If
+                channel = status And &HF
+                Select Case status And &HF0
+                    Case &HB0
+                        If writeBytes(pos) = 0 Then msb(channel) = pos + 1
+                        If writeBytes(pos) = &H20 Then lsb(channel) = pos + 1
+                        pos += 2
+                    Case &HC0
+                        If msb(channel) > 0 And lsb(channel) > 0 Then changeVoice(msb(channel), lsb(channel), pos)
+                        pos += 1
+                    Case &HD0
+                        pos += 1
+                    Case Else
+                        pos += 2
+                End Select
+            End If
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Reads the variable-length number at pos, seven bits a byte, and moves pos past it.
+    ''' </summary>
+    Private Function readNumber(ByRef pos As Integer) As Integer
+        Dim number As Integer = 0
+        Do
+            number = number * 128 + (writeBytes(pos) And &H7F)
+            pos += 1
+        Loop While writeBytes(pos - 1) >= &H80
+        Return number
+    End Function
+
+    Private Sub changeVoice(ByVal msbPos As Integer, ByVal lsbPos As Integer, ByVal programPos As Integer)
+        Dim i As Integer = convVoiceOld.IndexOf(convSt(writeBytes(msbPos)) & "-" & convSt(writeBytes(lsbPos)) & "-" & convSt(writeBytes(programPos)))
+        If i >= 0 Then
+            Dim voice() As String = convVoiceNew(i).Split("-")
+            writeBytes(msbPos) = CByte(voice(0))
+            writeBytes(lsbPos) = CByte(voice(1))
+            writeBytes(programPos) = CByte(voice(2))
+        End If
+    End Sub
 
     ''' <summary>
     ''' Pads to three digits: 7 gives "007", 42 gives "042" and 123 gives "123". Values of 1000 and
