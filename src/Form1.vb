@@ -80,15 +80,19 @@ Public Class Form1
             fils = System.IO.Directory.GetFiles(srcFolder)
             For Each filnavn As String In fils
                 Dim fil As New FileInfo(filnavn)
-                ' The extension is the lower-cased text after the last dot. A name with no dot is
-                ' tested as a whole.
-                If YamahaCommon.exts.Contains(filnavn.ToLower.Substring(filnavn.LastIndexOf(".") + 1)) Then
+                If isStyleFile(filnavn) Then
                     fillist.Add(filnavn)
                 End If
             Next
         Catch
         End Try
     End Sub
+
+    Private Function isStyleFile(ByVal filnavn As String) As Boolean
+        ' The extension is the lower-cased text after the last dot. A name with no dot is
+        ' tested as a whole.
+        Return YamahaCommon.exts.Contains(filnavn.ToLower.Substring(filnavn.LastIndexOf(".") + 1))
+    End Function
 
     Private Sub OpenConversionFileToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenConversionFileToolStripMenuItem.Click
         ' All three lists are rebuilt on each open, so data from an earlier conversion file never
@@ -141,7 +145,7 @@ Public Class Form1
         enfil = True
         fillist.Clear()
         For Each filename As String In e.Data.GetData(DataFormats.FileDrop)
-            If YamahaCommon.exts.Contains(filename.ToLower.Substring(filename.LastIndexOf(".") + 1)) Then
+            If isStyleFile(filename) Then
                 fillist.Add(filename)
             End If
         Next
