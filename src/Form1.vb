@@ -37,11 +37,11 @@ Public Class Form1
         OpenFileDialog1.Multiselect = True
         OpenFileDialog1.Filter = YamahaCommon.validStyleExtensions
         OpenFileDialog1.FileName = ""
-        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
+        f1open = OpenFileDialog1.ShowDialog() = DialogResult.OK
+        If f1open Then
             For Each filename As String In OpenFileDialog1.FileNames
                 fillist.Add(filename)
             Next
-            f1open = True
         End If
     End Sub
 
@@ -50,17 +50,20 @@ Public Class Form1
         FolderBrowserDialog1.ShowNewFolderButton = False
         Dim result As DialogResult = FolderBrowserDialog1.ShowDialog()
         sFolder = FolderBrowserDialog1.SelectedPath
-        If sFolder = "" Then
+        If result <> DialogResult.OK Or sFolder = "" Then
             MessageBox.Show("No Folder selected", "Error")
             Exit Sub
         End If
         FolderBrowserDialog1.Description = "Select Destination Folder"
         FolderBrowserDialog1.ShowNewFolderButton = True
         result = FolderBrowserDialog1.ShowDialog()
+        If result <> DialogResult.OK Then Exit Sub
         dFolder = FolderBrowserDialog1.SelectedPath
-        ' Output goes to a separate folder, so the two paths must differ.
+        ' Output goes to a separate folder, so the two paths must differ. dFolder is already
+        ' replaced, so the files opened before are not converted either.
         If sFolder = dFolder Then
             MessageBox.Show("Source Folder and Destination Folder MUST be different Folders. Please retry!", "Error")
+            f1open = False
             Exit Sub
         End If
         enfil = False
@@ -104,26 +107,28 @@ Public Class Form1
         OpenFileDialog1.Filter = "Tekstfiler (*.txt)|*.txt|Alle filer (*.*)|*.*"
         Dim tekst As String
         Dim convData As Array
-        If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            Dim MyFileToRead As New System.IO.StreamReader(OpenFileDialog1.FileName)
-            ' Reading stops at the first empty line, and at end of file, since ReadLine then
-            ' returns Nothing and Nothing equals "" in VB. Any lines after a blank line are
-            ' ignored.
-            Do
-                tekst = MyFileToRead.ReadLine()
-                If tekst <> "" Then
-                    convSets.Add(tekst)
-                    ' Each line must read "old;new", and only the first two fields are used. A voice
-                    ' is MSB-LSB-program, each of three digits: for example "000-112-000;000-112-001"
-                    ' maps the first voice to the second.
-                    convData = tekst.Split(";")
-                    convVoiceOld.Add(convData(0))
-                    convVoiceNew.Add(convData(1))
-                End If
-            Loop Until tekst = ""
-            MyFileToRead.Close()
+        f2open = OpenFileDialog1.ShowDialog() = DialogResult.OK
+        If f2open Then
+            Using MyFileToRead As New System.IO.StreamReader(OpenFileDialog1.FileName)
+                ' Reading stops at the first empty line, and at end of file, since ReadLine then
+                ' returns Nothing and Nothing equals "" in VB. Any lines after a blank line are
+                ' ignored.
+                Do
+                    tekst = MyFileToRead.ReadLine()
+                    If tekst <> "" Then
+                        convSets.Add(tekst)
+                        ' Each line must read "old;new", and only the first two fields are used; a line
+                        ' without a semicolon changes nothing. A voice is MSB-LSB-program, each of three
+                        ' digits: for example "000-112-000;000-112-001" maps the first voice to the second.
+                        convData = tekst.Split(";")
+                        If convData.Length > 1 Then
+                            convVoiceOld.Add(convData(0))
+                            convVoiceNew.Add(convData(1))
+                        End If
+                    End If
+                Loop Until tekst = ""
+            End Using
         End If
-        f2open = True
     End Sub
 
     Private Sub VoiceChange_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click

@@ -89,7 +89,8 @@ Public Class Form1Tests
         Next
     End Sub
 
-    ' The picked files are saved through the Save dialog; the line after the empty line changes nothing.
+    ' The picked files are saved through the Save dialog; a line without a semicolon and the line after
+    ' the empty line change nothing.
     <Fact>
     Public Sub OpenFilesSavesEachThroughTheSaveDialogAndReadsUpToTheEmptyLine()
         Dim picked As String() = StyleFiles(Path.Combine(dir, "in"), "a.sty", "b.bcs")
@@ -97,7 +98,7 @@ Public Class Form1Tests
         Using New Dialogs(Dialogs.FileName(picked))
             form.OpenFileToolStripMenuItem.PerformClick()
         End Using
-        OpenConversionFile(lines(0), "", lines(1))
+        OpenConversionFile("008-000-005", lines(0), "", lines(1))
         Using New Dialogs(Dialogs.FileName(saved(0)), Dialogs.FileName(saved(1)), Dialogs.Press("OK"))
             form.Button1.PerformClick()
         End Using
@@ -122,14 +123,27 @@ Public Class Form1Tests
         Assert.Equal(Style(piano2, organ2), IO.File.ReadAllBytes(Path.Combine(dir, "b.pst")))
     End Sub
 
+    ' A cancelled conversion file, or the same folder twice, leaves nothing to convert, also after a
+    ' folder was opened.
     <Fact>
     Public Sub ErrorsWhenNothingIsChosenOrBothFoldersAreTheSame()
+        Dim destination As String = Directory.CreateDirectory(Path.Combine(dir, "destination")).FullName
+        Dim conversion As String = Path.Combine(dir, "conversion.txt")
+        IO.File.WriteAllLines(conversion, lines)
         Using shown As New Dialogs(Dialogs.Press("OK"), Dialogs.Press("Cancel"), Dialogs.Press("OK"),
-                                   Dialogs.Folder(form.FolderBrowserDialog1, dir), Dialogs.Folder(form.FolderBrowserDialog1, dir), Dialogs.Press("OK"))
+                                   Dialogs.Folder(form.FolderBrowserDialog1, dir), Dialogs.Folder(form.FolderBrowserDialog1, destination), Dialogs.Press("Cancel"), Dialogs.Press("OK"),
+                                   Dialogs.FileName(conversion), Dialogs.Folder(form.FolderBrowserDialog1, dir), Dialogs.Folder(form.FolderBrowserDialog1, dir), Dialogs.Press("OK"), Dialogs.Press("OK"))
             form.Button1.PerformClick()
             form.OpenFolderToolStripMenuItem.PerformClick()
             form.OpenFolderToolStripMenuItem.PerformClick()
-            Assert.Equal({"Error: No conversion data file opened and/or No style file selected.", "Browse For Folder", "Error: No Folder selected", "Browse For Folder", "Browse For Folder", "Error: Source Folder and Destination Folder MUST be different Folders. Please retry!"}, shown.Shown)
+            form.OpenConversionFileToolStripMenuItem.PerformClick()
+            form.Button1.PerformClick()
+            form.OpenConversionFileToolStripMenuItem.PerformClick()
+            form.OpenFolderToolStripMenuItem.PerformClick()
+            form.Button1.PerformClick()
+            Dim notChosen As String = "Error: No conversion data file opened and/or No style file selected."
+            Assert.Equal({notChosen, "Browse For Folder", "Error: No Folder selected", "Browse For Folder", "Browse For Folder", "Open", notChosen,
+                          "Open", "Browse For Folder", "Browse For Folder", "Error: Source Folder and Destination Folder MUST be different Folders. Please retry!", notChosen}, shown.Shown)
         End Using
     End Sub
 
