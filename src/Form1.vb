@@ -82,7 +82,6 @@ Public Class Form1
             ' is swallowed, leaving whatever was already added.
             fils = System.IO.Directory.GetFiles(srcFolder)
             For Each filnavn As String In fils
-                Dim fil As New FileInfo(filnavn)
                 If isStyleFile(filnavn) Then
                     fillist.Add(filnavn)
                 End If
